@@ -1,6 +1,6 @@
 Imports M2M_RTU_NET.M2MRTU_API
 
-Public Class Form1
+Partial Public Class Form1
 
 
 #Region "Tootips"

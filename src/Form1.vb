@@ -5,7 +5,7 @@ Imports System.Text
 ''' Every library call runs on the UI thread, so the form does not repaint until a handler returns,
 ''' apart from the DoEvents call in the station listing.
 ''' </summary>
-Public Class Form1
+Partial Public Class Form1
     ''' <summary>
     ''' Set by GET_Total_Station_NUM and kept between clicks; the station listing loop runs over it.
     ''' </summary>
