@@ -49,6 +49,25 @@ Partial Class Form1
         Me.txtRemoteIOData = New System.Windows.Forms.TextBox
         Me.btnWriteAoRemote = New System.Windows.Forms.Button
         Me.btnWriteDoRemote = New System.Windows.Forms.Button
+        Me.Button_Read = New System.Windows.Forms.Button
+        Me.Button_write = New System.Windows.Forms.Button
+        Me.Button_clear_com = New System.Windows.Forms.Button
+        Me.Label_UID = New System.Windows.Forms.Label
+        Me.TextBox_UID = New System.Windows.Forms.TextBox
+        Me.Label_serial_num = New System.Windows.Forms.Label
+        Me.TextBox_product_type = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TextBox_Product_Version = New System.Windows.Forms.TextBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.TextBox_origin_date = New System.Windows.Forms.TextBox
+        Me.TextBox_origin_time = New System.Windows.Forms.TextBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.TextBox_mft_date = New System.Windows.Forms.TextBox
+        Me.TextBox_mft_time = New System.Windows.Forms.TextBox
+        Me.Label_ret = New System.Windows.Forms.Label
+        Me.TextBox_Protocol_vsn = New System.Windows.Forms.TextBox
+        Me.TextBox_FW_version = New System.Windows.Forms.TextBox
+        Me.TextBox_boot_version = New System.Windows.Forms.TextBox
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -345,11 +364,175 @@ Partial Class Form1
         Me.btnWriteDoRemote.Text = "Write DO ch0 (invert)"
         Me.btnWriteDoRemote.UseVisualStyleBackColor = True
         '
+        'Button_Read
+        '
+        Me.Button_Read.Location = New System.Drawing.Point(796, 21)
+        Me.Button_Read.Name = "Button_Read"
+        Me.Button_Read.Size = New System.Drawing.Size(80, 37)
+        Me.Button_Read.TabIndex = 22
+        Me.Button_Read.Text = "Read COM 1"
+        Me.Button_Read.UseVisualStyleBackColor = True
+        '
+        'Button_write
+        '
+        Me.Button_write.Location = New System.Drawing.Point(882, 21)
+        Me.Button_write.Name = "Button_write"
+        Me.Button_write.Size = New System.Drawing.Size(100, 37)
+        Me.Button_write.TabIndex = 23
+        Me.Button_write.Text = "Write Product Version"
+        Me.Button_write.UseVisualStyleBackColor = True
+        '
+        'Button_clear_com
+        '
+        Me.Button_clear_com.Location = New System.Drawing.Point(988, 21)
+        Me.Button_clear_com.Name = "Button_clear_com"
+        Me.Button_clear_com.Size = New System.Drawing.Size(60, 37)
+        Me.Button_clear_com.TabIndex = 24
+        Me.Button_clear_com.Text = "clr"
+        Me.Button_clear_com.UseVisualStyleBackColor = True
+        '
+        'Label_UID
+        '
+        Me.Label_UID.AutoSize = True
+        Me.Label_UID.Location = New System.Drawing.Point(796, 73)
+        Me.Label_UID.Name = "Label_UID"
+        Me.Label_UID.TabIndex = 25
+        Me.Label_UID.Text = "UID:"
+        '
+        'TextBox_UID
+        '
+        Me.TextBox_UID.Location = New System.Drawing.Point(910, 70)
+        Me.TextBox_UID.Name = "TextBox_UID"
+        Me.TextBox_UID.Size = New System.Drawing.Size(138, 22)
+        Me.TextBox_UID.TabIndex = 26
+        '
+        'Label_serial_num
+        '
+        Me.Label_serial_num.AutoSize = True
+        Me.Label_serial_num.Location = New System.Drawing.Point(796, 101)
+        Me.Label_serial_num.Name = "Label_serial_num"
+        Me.Label_serial_num.TabIndex = 27
+        Me.Label_serial_num.Text = "Product type:"
+        '
+        'TextBox_product_type
+        '
+        Me.TextBox_product_type.Location = New System.Drawing.Point(910, 98)
+        Me.TextBox_product_type.Name = "TextBox_product_type"
+        Me.TextBox_product_type.Size = New System.Drawing.Size(138, 22)
+        Me.TextBox_product_type.TabIndex = 28
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(796, 129)
+        Me.Label2.Name = "Label2"
+        Me.Label2.TabIndex = 29
+        Me.Label2.Text = "Product version:"
+        '
+        'TextBox_Product_Version
+        '
+        Me.TextBox_Product_Version.Location = New System.Drawing.Point(910, 126)
+        Me.TextBox_Product_Version.Name = "TextBox_Product_Version"
+        Me.TextBox_Product_Version.Size = New System.Drawing.Size(138, 22)
+        Me.TextBox_Product_Version.TabIndex = 30
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(796, 157)
+        Me.Label7.Name = "Label7"
+        Me.Label7.TabIndex = 31
+        Me.Label7.Text = "Origin date / time:"
+        '
+        'TextBox_origin_date
+        '
+        Me.TextBox_origin_date.Location = New System.Drawing.Point(910, 154)
+        Me.TextBox_origin_date.Name = "TextBox_origin_date"
+        Me.TextBox_origin_date.Size = New System.Drawing.Size(80, 22)
+        Me.TextBox_origin_date.TabIndex = 32
+        '
+        'TextBox_origin_time
+        '
+        Me.TextBox_origin_time.Location = New System.Drawing.Point(996, 154)
+        Me.TextBox_origin_time.Name = "TextBox_origin_time"
+        Me.TextBox_origin_time.Size = New System.Drawing.Size(52, 22)
+        Me.TextBox_origin_time.TabIndex = 33
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(796, 185)
+        Me.Label8.Name = "Label8"
+        Me.Label8.TabIndex = 34
+        Me.Label8.Text = "Mfg date / time:"
+        '
+        'TextBox_mft_date
+        '
+        Me.TextBox_mft_date.Location = New System.Drawing.Point(910, 182)
+        Me.TextBox_mft_date.Name = "TextBox_mft_date"
+        Me.TextBox_mft_date.Size = New System.Drawing.Size(80, 22)
+        Me.TextBox_mft_date.TabIndex = 35
+        '
+        'TextBox_mft_time
+        '
+        Me.TextBox_mft_time.Location = New System.Drawing.Point(996, 182)
+        Me.TextBox_mft_time.Name = "TextBox_mft_time"
+        Me.TextBox_mft_time.Size = New System.Drawing.Size(52, 22)
+        Me.TextBox_mft_time.TabIndex = 36
+        '
+        'Label_ret
+        '
+        Me.Label_ret.AutoSize = True
+        Me.Label_ret.Location = New System.Drawing.Point(796, 213)
+        Me.Label_ret.Name = "Label_ret"
+        Me.Label_ret.TabIndex = 37
+        Me.Label_ret.Text = "Protocol / FW / Boot:"
+        '
+        'TextBox_Protocol_vsn
+        '
+        Me.TextBox_Protocol_vsn.Location = New System.Drawing.Point(910, 210)
+        Me.TextBox_Protocol_vsn.Name = "TextBox_Protocol_vsn"
+        Me.TextBox_Protocol_vsn.Size = New System.Drawing.Size(42, 22)
+        Me.TextBox_Protocol_vsn.TabIndex = 38
+        '
+        'TextBox_FW_version
+        '
+        Me.TextBox_FW_version.Location = New System.Drawing.Point(958, 210)
+        Me.TextBox_FW_version.Name = "TextBox_FW_version"
+        Me.TextBox_FW_version.Size = New System.Drawing.Size(42, 22)
+        Me.TextBox_FW_version.TabIndex = 39
+        '
+        'TextBox_boot_version
+        '
+        Me.TextBox_boot_version.Location = New System.Drawing.Point(1006, 210)
+        Me.TextBox_boot_version.Name = "TextBox_boot_version"
+        Me.TextBox_boot_version.Size = New System.Drawing.Size(42, 22)
+        Me.TextBox_boot_version.TabIndex = 40
+        '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(809, 590)
+        Me.ClientSize = New System.Drawing.Size(1060, 590)
+        Me.Controls.Add(Me.Button_Read)
+        Me.Controls.Add(Me.Button_write)
+        Me.Controls.Add(Me.Button_clear_com)
+        Me.Controls.Add(Me.Label_UID)
+        Me.Controls.Add(Me.TextBox_UID)
+        Me.Controls.Add(Me.Label_serial_num)
+        Me.Controls.Add(Me.TextBox_product_type)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.TextBox_Product_Version)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.TextBox_origin_date)
+        Me.Controls.Add(Me.TextBox_origin_time)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.TextBox_mft_date)
+        Me.Controls.Add(Me.TextBox_mft_time)
+        Me.Controls.Add(Me.Label_ret)
+        Me.Controls.Add(Me.TextBox_Protocol_vsn)
+        Me.Controls.Add(Me.TextBox_FW_version)
+        Me.Controls.Add(Me.TextBox_boot_version)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
