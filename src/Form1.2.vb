@@ -80,4 +80,17 @@ Partial Public Class Form1
   End Sub
 
 
+  Private Sub Button_clear_com_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_clear_com.Click
+    TextBox_UID.Text = ""
+    TextBox_product_type.Text = ""
+    TextBox_Product_Version.Text = ""
+    TextBox_origin_date.Text = ""
+    TextBox_origin_time.Text = ""
+    TextBox_mft_date.Text = ""
+    TextBox_mft_time.Text = ""
+    TextBox_Protocol_vsn.Text = ""
+    TextBox_FW_version.Text = ""
+    TextBox_boot_version.Text = ""
+  End Sub
+
 End Class
