@@ -63,8 +63,11 @@ Public Module Helpers
                 Next
             End Sub
         timer.Start()
-        Click(form, name)
-        timer.Dispose()
+        Try
+            Click(form, name)
+        Finally
+            timer.Dispose()
+        End Try
         Return text
     End Function
 

@@ -16,7 +16,7 @@ Public Class StartTests
             Sub()
                 timer.Stop()
                 Try
-                    shown = Application.OpenForms(0)
+                    shown = Application.OpenForms(Application.OpenForms.Count - 1)
                     missing = {"GroupBox1", "GroupBox2", "GroupBox3", "Button_Read", "Button_write", "Button_clear_com",
                                "TextBox_Product_Version", "Label8", "Label7", "Label_serial_num", "Label_UID", "Label_ret",
                                "TextBox_product_type", "TextBox_UID", "Label2", "TextBox_Protocol_vsn", "TextBox_FW_version",
