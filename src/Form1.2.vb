@@ -41,7 +41,10 @@ Partial Public Class Form1
     Dim RTU_Info_Data As M2M_RTU_info_data_structure
 
     retval = M2MRTUAPI.RTU_read_info(COM_num, RTU_Info_Data)
-
+    If retval <> 0 Then
+      MsgBox("fails to read COM " & COM_num.ToString & ", Error: " & retval.ToString)
+      Exit Sub
+    End If
 
     TextBox_UID.Text = CStr(RTU_Info_Data.UID)
     TextBox_product_type.Text = CStr(RTU_Info_Data.product_type)
@@ -69,13 +72,15 @@ Partial Public Class Form1
     If (Integer.TryParse(TextBox_Product_Version.Text, temp)) Then
       product_vsn = temp
     Else
-      ' Empty, non-numeric or out-of-range text falls back to product version 1, and that value is
-      ' still written to the device.
-      product_vsn = 1
+      ' Empty, non-numeric or out-of-range text is refused, and nothing is written to the device.
+      MsgBox("Product version must be a whole number")
+      Exit Sub
     End If
 
     retval = M2MRTUAPI.RTU_write_info(COM_num, product_vsn)
-
+    If retval <> 0 Then
+      MsgBox("fails to write product version, Error: " & retval.ToString)
+    End If
 
   End Sub
 

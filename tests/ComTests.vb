@@ -17,7 +17,19 @@ Public Class ComTests
     End Sub
 
     <Fact>
-    Public Sub WriteSetsTheProductVersionAndNonNumbersWrite1()
+    Public Sub ReadWithNoUnitOnCom1ShowsTheErrorAndNoData()
+        Dim data = SampleData()
+        data.<com>.@port = "2"
+        UseData(data)
+        Dim form = ShowForm()
+
+        Assert.Contains("fails to read COM 1, Error: 9", ClickForMessage(form, "Button_Read"))
+        Assert.All(InfoBoxes, Sub(n) Assert.Equal("", Box(form, n).Text))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub WriteSetsTheProductVersionAndRefusesNonNumbers()
         Dim path = UseData(SampleData())
         Dim form = ShowForm()
         Box(form, "TextBox_Product_Version").Text = "7"
@@ -25,9 +37,8 @@ Public Class ComTests
         Assert.Equal("7", XElement.Load(path).<com>.@product_vsn)
 
         Box(form, "TextBox_Product_Version").Text = "x"
-        Click(form, "Button_write")
-        Click(form, "Button_Read")
-        Assert.Equal("1", Box(form, "TextBox_Product_Version").Text)
+        Assert.Contains("Product version must be a whole number", ClickForMessage(form, "Button_write"))
+        Assert.Equal("7", XElement.Load(path).<com>.@product_vsn)
         form.Close()
     End Sub
 
