@@ -158,9 +158,8 @@ Partial Public Class Form1
         Dim mbSlaveID As Byte
         Dim strModbusName As String
 
-        ' Convert.ToUInt32 throws FormatException on empty or non-numeric text and
-        ' OverflowException on negative values; no handler catches them.
-        stationID = Convert.ToUInt32(txtStationID.Text)
+        ' Empty, negative or non-numeric text is refused here and in every handler that reads the box.
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
         ' Slave ID &HFF with the name "Local IO" is the pair the local handlers use for the unit's
         ' own I/O; the remote handlers take both from the text boxes.
         mbSlaveID = &HFF
@@ -275,7 +274,7 @@ Partial Public Class Form1
         Dim ui32Output As UInt64
         Dim stationID As UInt32
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
         mbSlaveID = &HFF
         ui32Output = 0
         ui8Data = System.Text.Encoding.Default.GetBytes("Local IO")
@@ -308,7 +307,7 @@ Partial Public Class Form1
         Dim ui32Output As UInt64
         Dim stationID As UInt32
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
         mbSlaveID = &HFF
         ui32Output = 0
         ui8Data = System.Text.Encoding.Default.GetBytes("Local IO")
@@ -346,10 +345,9 @@ Partial Public Class Form1
         Dim ui32Output As UInt64
         Dim strOutputBin As String
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
-        ' Convert.ToUInt32 throws FormatException on empty or non-numeric text, and the implicit
-        ' narrowing to Byte throws OverflowException above 255. Nothing here catches either.
-        mbSlaveID = Convert.ToUInt32(txtMbID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
+        ' Empty, non-numeric or out-of-range (above 255) text is refused here and in every handler.
+        If Not Byte.TryParse(txtMbID.Text, mbSlaveID) Then MsgBox("Modbus ID must be a whole number from 0 to 255") : Exit Sub
         strModbusName = txtMbName.Text
         ui8Data = System.Text.Encoding.Default.GetBytes(strModbusName)
 
@@ -437,8 +435,8 @@ Partial Public Class Form1
         Dim ui32Output As UInt64
         Dim stationID As UInt32
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
-        mbSlaveID = Convert.ToUInt32(txtMbID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
+        If Not Byte.TryParse(txtMbID.Text, mbSlaveID) Then MsgBox("Modbus ID must be a whole number from 0 to 255") : Exit Sub
         strModbusName = txtMbName.Text
 
         ui8Data = System.Text.Encoding.Default.GetBytes(strModbusName)
@@ -464,8 +462,8 @@ Partial Public Class Form1
         Dim stationID As UInt32
         Dim strModbusName As String
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
-        mbSlaveID = Convert.ToUInt32(txtMbID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
+        If Not Byte.TryParse(txtMbID.Text, mbSlaveID) Then MsgBox("Modbus ID must be a whole number from 0 to 255") : Exit Sub
         strModbusName = txtMbName.Text
 
         ui8Data = System.Text.Encoding.Default.GetBytes(strModbusName)
@@ -498,8 +496,8 @@ Partial Public Class Form1
         Dim stationID As UInt32
         Dim strModbusName As String
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
-        mbSlaveID = Convert.ToUInt32(txtMbID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
+        If Not Byte.TryParse(txtMbID.Text, mbSlaveID) Then MsgBox("Modbus ID must be a whole number from 0 to 255") : Exit Sub
         strModbusName = txtMbName.Text
 
         ui8Data = System.Text.Encoding.Default.GetBytes(strModbusName)
@@ -533,8 +531,8 @@ Partial Public Class Form1
         Dim ui8Data() As Byte
         Dim stationID As UInt32
 
-        stationID = Convert.ToUInt32(txtStationID.Text)
-        mbSlaveID = Convert.ToUInt32(txtMbID.Text)
+        If Not UInt32.TryParse(txtStationID.Text, stationID) Then MsgBox("Station ID must be a whole number of 0 or more") : Exit Sub
+        If Not Byte.TryParse(txtMbID.Text, mbSlaveID) Then MsgBox("Modbus ID must be a whole number from 0 to 255") : Exit Sub
         strModbusName = txtMbName.Text
 
         ui8Data = System.Text.Encoding.Default.GetBytes(strModbusName)

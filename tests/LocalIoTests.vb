@@ -31,6 +31,20 @@ Public Class LocalIoTests
     End Sub
 
     <Fact>
+    Public Sub EmptyOrNonNumericIdsAreReportedNotThrown()
+        UseData(SampleData())
+        Dim form = ShowForm()
+        Box(form, "txtStationID").Text = ""
+        Assert.Contains("Station ID must be a whole number", ClickForMessage(form, "btnRead"))
+
+        Box(form, "txtStationID").Text = "2"
+        Box(form, "txtMbID").Text = "x"
+        Assert.Contains("Modbus ID must be a whole number", ClickForMessage(form, "btnReadRemote"))
+        Assert.Equal("", Box(form, "txtRemoteIOData").Text)
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub WriteDoInvertsChannel0()
         Dim path = UseData(SampleData())
         Dim form = ShowForm()
