@@ -1,5 +1,5 @@
 ' Stand-in for the COM-port part of the vendor library M2M_RTU_NET, which cannot be had: a unit on
-' a serial port. Written from Form1.2.vb's calls alone; each unit is a "com" element of the
+' a serial port. Written from Form1.ComInfo.vb's calls alone; each unit is a "com" element of the
 ' stand-in's data file (see M2M_RTU.vb), and a write is saved to that file.
 Namespace M2MRTU_API
 
