@@ -18,12 +18,10 @@ Partial Public Class Form1
     ''' </summary>
     Private Function GetModbus_Module_Name(ByVal bSrc() As Byte, ByVal n As Integer) As String
         Dim str As String
-        Dim ary(0) As Char
 
         str = Encoding.Default.GetString(bSrc, n * 24, 24)
-        ary(0) = Chr(0)
 
-        Return (str.Trim(ary))
+        Return str.Trim(Chr(0))
     End Function
 
     ''' <summary>
@@ -58,8 +56,6 @@ Partial Public Class Form1
         Dim return_value As Integer
         Dim TotalInfo As M2M_RTU.OPC_Total_Info
         Dim strName As String
-        Dim strName1 As String
-        Dim ModuleName As String
         Dim ModbusName As String
 
         txtVersion.Text = getAPIVersion()
@@ -116,15 +112,15 @@ Partial Public Class Form1
                 txtInformation.AppendText("Station ID = " & TotalInfo.uiStationID.ToString & ControlChars.NewLine)
                 txtInformation.AppendText("  device type = " & TotalInfo.uiModule.ToString & ControlChars.NewLine)
 
-                strName1 = Encoding.Unicode.GetString(TotalInfo.bModule_Name).Trim(Chr(0))
-                txtInformation.AppendText("  Module Name = " & strName1 & ControlChars.NewLine)
+                strName = Encoding.Unicode.GetString(TotalInfo.bModule_Name).Trim(Chr(0))
+                txtInformation.AppendText("  Module Name = " & strName & ControlChars.NewLine)
                 txtInformation.AppendText("  Modbus Number = " & TotalInfo.uiModbus_Num.ToString & ControlChars.NewLine)
 
                 For mb As Integer = 0 To TotalInfo.uiModbus_Num - 1
                     txtInformation.AppendText("" & vbTab & "-- Modbus(" & mb.ToString & ") --" & ControlChars.NewLine)
 
-                    ModuleName = GetModbus_Module_Name(TotalInfo.bModbus_Module_Name, mb)
-                    txtInformation.AppendText("" & vbTab & "Name = " & ModuleName & ControlChars.NewLine)
+                    ModbusName = GetModbus_Module_Name(TotalInfo.bModbus_Module_Name, mb)
+                    txtInformation.AppendText("" & vbTab & "Name = " & ModbusName & ControlChars.NewLine)
                     txtInformation.AppendText(vbTab & "sID = " & TotalInfo.bSlave_ID(mb).ToString & ControlChars.NewLine)
                     txtInformation.AppendText(vbTab & "DI x" & TotalInfo.bDI_Num(mb).ToString & ControlChars.NewLine)
                     txtInformation.AppendText(vbTab & "DO x" & TotalInfo.bDO_Num(mb).ToString & ControlChars.NewLine)
