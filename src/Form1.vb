@@ -143,7 +143,7 @@ Partial Public Class Form1
         Dim use_temprature_or_not As Byte
         Dim sGPSData() As Byte
         Dim ui8Data() As Byte
-        Dim unit_Voltage As Double
+        Dim current_mA As Double
         Dim return_values As Integer
         Dim strOutput As String
         Dim need_sleep As Byte
@@ -235,8 +235,8 @@ Partial Public Class Form1
             txtIOData.AppendText("AI ch0 Hex=" & ui32Output.ToString & ControlChars.NewLine)
             ' Scales a 0 to 4095 reading to 0 to 20 mA: 4095 gives 20.000 and 2048 gives 10.002.
             ' The result is in mA.
-            unit_Voltage = (ui32Output / 4095) * 20 ' 4095 is resolution, 20 is maximum current = 20mA
-            txtIOData.AppendText("  Hex --> mA :" & unit_Voltage.ToString("F3") & " mA" & ControlChars.NewLine)
+            current_mA = (ui32Output / 4095) * 20 ' 4095 is resolution, 20 is maximum current = 20mA
+            txtIOData.AppendText("  Hex --> mA :" & current_mA.ToString("F3") & " mA" & ControlChars.NewLine)
         Else
             txtIOData.AppendText("AI ch0 Hex=" & ui32Output.ToString & ", Error=" & return_values.ToString & ControlChars.NewLine)
         End If
@@ -329,7 +329,7 @@ Partial Public Class Form1
     Private Sub btnReadRemote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadRemote.Click
         Dim use_temprature_or_not As Byte
         Dim ui8Data() As Byte
-        Dim unit_Voltage As Double
+        Dim current_mA As Double
         Dim return_values As Integer
         Dim need_sleep As Byte
 
@@ -405,8 +405,8 @@ Partial Public Class Form1
         return_values = M2M_RTU.GET_Modbus_AI_Channel(stationID, ui8Data, mbSlaveID, 0, use_temprature_or_not, need_sleep, ui32Output)
         If return_values = 0 Then
             txtRemoteIOData.AppendText("AI ch0 Hex=" & ui32Output.ToString & ControlChars.NewLine)
-            unit_Voltage = (ui32Output / 4095) * 20 ' 4095 is resolution, 20 is maximum current = 20mA
-            txtRemoteIOData.AppendText("  Hex --> mA :" & unit_Voltage.ToString("F3") & " mA" & ControlChars.NewLine)
+            current_mA = (ui32Output / 4095) * 20 ' 4095 is resolution, 20 is maximum current = 20mA
+            txtRemoteIOData.AppendText("  Hex --> mA :" & current_mA.ToString("F3") & " mA" & ControlChars.NewLine)
         Else
             txtRemoteIOData.AppendText("AI ch0 Hex=" & ui32Output.ToString & ", Error=" & return_values.ToString & ControlChars.NewLine)
         End If
