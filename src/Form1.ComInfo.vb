@@ -64,14 +64,9 @@ Partial Public Class Form1
     ' same port.
     Dim COM_num As Integer = 1
     Dim retval As Integer
-    Dim temp As Integer
     Dim product_vsn As Integer
 
-    temp = 0
-    ' TryParse leaves temp at zero on failure, so temp is only copied when parsing succeeds.
-    If (Integer.TryParse(TextBox_Product_Version.Text, temp)) Then
-      product_vsn = temp
-    Else
+    If Not Integer.TryParse(TextBox_Product_Version.Text, product_vsn) Then
       ' Empty, non-numeric or out-of-range text is refused, and nothing is written to the device.
       MsgBox("Product version must be a whole number")
       Exit Sub
