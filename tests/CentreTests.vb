@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports System.Threading
 
-' Group (1): jobs 2 to 6.
+' Group (1): the RTU centre, its stations and its soft watchdog.
 Public Class CentreTests
 
     <Fact>
@@ -45,7 +45,7 @@ Public Class CentreTests
         form.Close()
     End Sub
 
-    ' Jobs 4 and 5: once the centre runs, its soft watchdog counts whole seconds.
+    ' Once the centre runs, its soft watchdog counts whole seconds.
     <Fact>
     Public Sub RunRtuStartsTheSoftWatchdog()
         Dim form = ShowForm()

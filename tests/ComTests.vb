@@ -1,4 +1,4 @@
-' The unit on COM 1: jobs 15 to 17.
+' The unit on COM 1: its factory information and product version.
 Public Class ComTests
 
     Private Shared ReadOnly InfoBoxes As String() = {"TextBox_UID", "TextBox_product_type", "TextBox_Product_Version",

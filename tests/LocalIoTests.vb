@@ -1,4 +1,4 @@
-' Group (2): jobs 7 to 9, the station's own I/O ("Local IO", slave 255).
+' Group (2): the station's own I/O ("Local IO", slave 255).
 Public Class LocalIoTests
 
     <Fact>

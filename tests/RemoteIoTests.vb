@@ -1,4 +1,4 @@
-' Group (3): jobs 10 to 14, a Modbus device named by the Modbus ID and Modbus Name boxes.
+' Group (3): a Modbus device named by the Modbus ID and Modbus Name boxes.
 Public Class RemoteIoTests
 
     <Fact>

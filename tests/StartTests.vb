@@ -2,7 +2,7 @@ Imports System.Reflection
 
 Public Class StartTests
 
-    ' Job 1: the VB application framework opens Form1 with every control of both designer pieces,
+    ' The VB application framework opens Form1 with every control of both designer pieces,
     ' Load makes the COM API ready, and closing saves My.Settings without error.
     <Fact>
     Public Sub StartsAsTheProgramDoesAndClosesCleanly()
